@@ -1,0 +1,28 @@
+Imports Microsoft.ConfigurationManagement.ManagementProvider
+Imports Microsoft.ConfigurationManagement.ManagementProvider.WqlQueryEngine
+
+Public Class CheckIPAddress
+
+    Public Shared Sub Checkipaddress(ByVal ipadd As String, ByVal connection As WqlConnectionManager)
+        Dim Query As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_G_System_NETWORK_ADAPTER_CONFIGURATION where SMS_G_System_NETWORK_ADAPTER_CONFIGURATION.IPAddress like '%" & EscapeWql(ipadd) & "%'")
+        Dim resources1 As Object
+        Dim retid = CType(Nothing, String)
+        ' Each matching adapter overwrites retid, so when several match, the last row returned
+        ' wins.
+        For Each resources In Query
+            resources1 = resources
+            retid = resources1.Properties("ResourceID").stringvalue.ToString
+        Next
+        ' No matching row leaves retid as Nothing, and a message is shown instead of the details.
+        If retid = Nothing Then
+            MessageBox.Show("Failed to find computer at IP address: " & ipadd)
+        Else :
+            GetSMSProvideData.Getcomsys(connection, "ResourceID = '" & retid & "'")
+        End If
+    End Sub
+
+    Private Shared Function EscapeWql(ByVal value As String) As String
+        Return Replace(Replace(value, "\", "\\"), "'", "\'")
+    End Function
+
+End Class

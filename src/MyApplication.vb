@@ -1,0 +1,6 @@
+''' <summary>
+''' No members here; startup options are set in the My.MyApplication constructor.
+''' </summary>
+Friend Class MyApplication
+
+End Class
