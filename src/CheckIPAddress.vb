@@ -9,7 +9,7 @@ Public Class CheckIPAddress
         Dim retid = CType(Nothing, String)
         ' Each matching adapter overwrites retid, so when several match, the last row returned
         ' wins.
-        For Each resources In Query
+        For Each resources As Object In Query
             resources1 = resources
             retid = resources1.Properties("ResourceID").stringvalue.ToString
         Next
@@ -17,7 +17,7 @@ Public Class CheckIPAddress
         If retid = Nothing Then
             MessageBox.Show("Failed to find computer at IP address: " & ipadd)
         Else :
-            GetSMSProvideData.Getcomsys(connection, "ResourceID = '" & retid & "'")
+            GetSMSProvideData.Getcomsys(connection, "ResourceID = '" & retid & "'", False)
         End If
     End Sub
 

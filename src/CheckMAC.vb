@@ -8,12 +8,12 @@ Public Class CheckMAC
         Dim resources1 As Object
         Dim retid As String = ""
         ' When several adapters match, the last row returned supplies the ResourceID.
-        For Each resources In Query
+        For Each resources As Object In Query
             resources1 = resources
             retid = resources1.Properties("ResourceID").stringvalue.ToString
         Next
         ' With no match, retid stays empty and Getcomsys is still called with ResourceID = ''.
-        GetSMSProvideData.Getcomsys(connection, "ResourceID = '" & retid & "'")
+        GetSMSProvideData.Getcomsys(connection, "ResourceID = '" & retid & "'", False)
     End Sub
 
     ''' <summary>

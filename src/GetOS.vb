@@ -11,17 +11,17 @@ Public Class GetOS
         ' If no system has this name, resid stays empty and both later queries filter on
         ' ResourceID = ''.
         Dim ressys As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_R_System where SMS_R_System.Name = '" & EscapeWql(comname) & "'")
-        For Each resources In ressys
+        For Each resources As Object In ressys
             Dim resources1 As Object = resources
             resid = resources1.Properties("ResourceID").stringvalue.ToString
         Next
         Dim getosname As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_G_System_OPERATING_SYSTEM where SMS_G_System_OPERATING_SYSTEM.ResourceID = '" & resid & "'")
-        For Each resources In getosname
+        For Each resources As Object In getosname
             Dim resources1 As Object = resources
             version = resources1.Properties("caption").stringvalue.ToString
         Next
         Dim getsystype As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_G_System_COMPUTER_SYSTEM where SMS_G_System_COMPUTER_SYSTEM.ResourceID = '" & resid & "'")
-        For Each resources In getsystype
+        For Each resources As Object In getsystype
             Dim resources1 As Object = resources
             type = resources1.Properties("SystemType").stringvalue.ToString
         Next

@@ -32,6 +32,7 @@ Public Class GetSMSProvideData
             Dim SysItemVariable As Object = queryResult.properties("SMS_R_System").objectvalue
             ' Get ResourceID 
             ResID = CType(SysItemVariable.Properties("ResourceID"), PropertyData).Value
+            RID = CType(SysItemVariable.Properties("DistinguishedName"), PropertyData).Value
 
             ' Get IP addresses                   
             Ipaddress = CType(CType(SysItemVariable.Properties("IPAddresses"), PropertyData).Value, IEnumerable).Cast(Of Object)().Aggregate(Of String)(Ipaddress, Function(current, resip) current & "," & resip.ToString())

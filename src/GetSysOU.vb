@@ -11,7 +11,7 @@ Public Class GetSysOU
         ' the caller.
         Try
             Dim OUquery As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_R_System where SMS_R_System.Name = '" & EscapeWql(comname) & "'")
-            For Each resources In OUquery
+            For Each resources As Object In OUquery
                 ' Only the last element of the SystemOUName array is kept. An empty array gives
                 ' index -1 and is caught below.
                 result = resources.Properties("SystemOUName").StringArrayValue(resources.Properties("SystemOUName").StringArrayValue.length - 1).ToString()

@@ -38,7 +38,7 @@ Public Class GetUptime
             ' Calculate uptime in seconds 
             UpTimeAndFreq = Convert.ToInt64(((Double.Parse(StartTime)) - (Double.Parse(UpTimeA))) / (Double.Parse(Freq)))
             'convert time to days ,Hrs, min syntax using convert time function 
-            FinalTime = ConvertTime.ConvertSouce(UpTimeAndFreq)
+            FinalTime = ConvertTime.ConvertNow(UpTimeAndFreq)
 
         Catch
             FinalTime = "Machine is inaccessable"

@@ -46,7 +46,7 @@ Public Class NewUi
         End If
         ' In RDP mode the domain list is not filled and Resetform is not run.
         If rdpud = True Then
-            Checkusername(ConnectSmsProvider.Connect, rdpun, rdpdo, False, rdpud, cbseaseatype.Text.ToString)
+            CheckUserName.Checkusername(ConnectSmsProvider.Connect, rdpun, rdpdo, False, rdpud, cbseaseatype.Text.ToString)
         Else
             Try
                 ' VB's "= Nothing" on a String is also true for "", so both null and empty domain
@@ -83,16 +83,16 @@ Public Class NewUi
             Getcomsys(ConnectSmsProvider.Connect, "Name = '" & EscapeWql(tbseacompname.Text) & "'", lblseardp.Text)
         ElseIf Not tbseasernum.Text = "" Then
             tslbl.Text = "Searching for " & tbseasernum.Text
-            Checkserialnum(ConnectSmsProvider.Connect, tbseasernum.Text, lblseardp.Text)
+            CheckSerialNum.Checkserialnum(ConnectSmsProvider.Connect, tbseasernum.Text, lblseardp.Text)
         ElseIf Not tbseauname.Text = "" Then
             tslbl.Text = "Searching for " & tbseauname.Text & " in " & cbdomlist.Text & " Domain"
-            Checkusername(ConnectSmsProvider.Connect, tbseauname.Text, cbdomlist.Text.ToString, True, lblseardp.Text, cbseaseatype.Text.ToString)
+            CheckUserName.Checkusername(ConnectSmsProvider.Connect, tbseauname.Text, cbdomlist.Text.ToString, True, lblseardp.Text, cbseaseatype.Text.ToString)
         End If
     End Sub
     Private Sub tbseauname_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tbseauname.KeyDown
         If (GetAsyncKeyState(13) <> 0) Then
             tslbl.Text = "Searching for " & tbseauname.Text & " in " & cbdomlist.Text & " Domain"
-            Checkusername(ConnectSmsProvider.Connect, tbseauname.Text, cbdomlist.Text.ToString, True, lblseardp.Text, cbseaseatype.Text.ToString)
+            CheckUserName.Checkusername(ConnectSmsProvider.Connect, tbseauname.Text, cbdomlist.Text.ToString, True, lblseardp.Text, cbseaseatype.Text.ToString)
         End If
     End Sub
     ''' <summary>
@@ -124,11 +124,11 @@ Public Class NewUi
                 tbseauname.Text = Split(objresult(0).ToString, "\")(1).ToString
                 cbdomlist.Text = Split(objresult(0).ToString, "\")(0).ToString
                 lblresuunameres.Text = objresult(0).ToString
-                Dim objuserinfo = Split(GetUserOU.ReadUserOU(objresult(0).ToString, ConnectSmsProvider.Connect), "|")
+                Dim objuserinfo = Split(GetUserOU.GetUser(objresult(0).ToString, ConnectSmsProvider.Connect), "|")
                 lblresuuoures.Text = objuserinfo(0).ToString
                 ' Checkpwd is read as six pipe fields in this order: expiry, lockout, phone, mail,
                 ' UPN, home drive.
-                Dim objpwdinfo = Split(Checkpwd(objresult(0).ToString), "|")
+                Dim objpwdinfo = Split(CheckPwd.Checkpwd(objresult(0).ToString), "|")
                 lblresupasexres.Text = objpwdinfo(0).ToString
                 lblresupasslores.Text = objpwdinfo(1).ToString
                 lblresuphnumres.Text = objpwdinfo(2).ToString
@@ -196,19 +196,19 @@ Public Class NewUi
             End If
             ' The live WMI-style queries and the remote-action buttons are enabled only when the
             ' computer answers a ping.
-            If Ping.PingComputer(objresult(1).ToString) Then
+            If Ping.m(objresult(1).ToString) Then
                 btrescclicent.Enabled = True
                 btresccon.Enabled = True
                 btresccshare.Enabled = True
                 btrescrdp.Enabled = True
                 lblrescadsiteres.Text = GetADSite.GetAdSite(objresult(1).ToString)
-                lblrescuptres.Text = GetUptime.ReadUptime(objresult(1).ToString)
+                lblrescuptres.Text = GetUptime.getuptime(objresult(1).ToString)
                 lblresccurusrres.Text = Currentusr.CheckCurrentUser(objresult(1).ToString)
 
                 lblrescpendres.Text = PendingReboot.Reboot(objresult(1).ToString)
                 ' Shares are appended without clearing, so they build up over several records
                 ' until Resetform clears the combo.
-                For Each sharesitem As String In GetShares.ListShares(objresult(1).ToString).Where(Function(item1) Not item1 = Nothing)
+                For Each sharesitem As String In GetShares.GetShareList(objresult(1).ToString).Where(Function(item1) Not item1 = Nothing)
                     cbresccshare.Items.Add(sharesitem)
                 Next
                 cbresccshare.Enabled = True
@@ -303,7 +303,7 @@ Public Class NewUi
     Private Sub tbseasernum_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tbseasernum.KeyDown
         If (GetAsyncKeyState(13) <> 0) Then
             tslbl.Text = "Searching for " & tbseasernum.Text
-            Checkserialnum(ConnectSmsProvider.Connect, tbseasernum.Text, lblseardp.Text)
+            CheckSerialNum.Checkserialnum(ConnectSmsProvider.Connect, tbseasernum.Text, lblseardp.Text)
         End If
     End Sub
     Private Sub dgseamultiuser_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles dgseamultiuser.DoubleClick
@@ -313,7 +313,7 @@ Public Class NewUi
         tslbl.Text = "Searching for " & tbseauname.Text & " in " & cbdomlist.Text & " Domain"
         ' Domain and user come from the grid row, not from cbdomlist. The columns are found by
         ' their designer names "Username" and "Domain".
-        Checkusername(ConnectSmsProvider.Connect, dgseamultiuser.CurrentRow.Cells("Username").Value.ToString, dgseamultiuser.CurrentRow.Cells("Domain").Value.ToString, False, lblseardp.Text, cbseaseatype.Text.ToString)
+        CheckUserName.Checkusername(ConnectSmsProvider.Connect, dgseamultiuser.CurrentRow.Cells("Username").Value.ToString, dgseamultiuser.CurrentRow.Cells("Domain").Value.ToString, False, lblseardp.Text, cbseaseatype.Text.ToString)
 
 
     End Sub
@@ -323,7 +323,7 @@ Public Class NewUi
             pansea.Visible = True
             tbseauname.Text = dgseamultiuser.CurrentRow.Cells("Username").Value.ToString
             tslbl.Text = "Searching for " & tbseauname.Text & " in " & cbdomlist.Text & " Domain"
-            Checkusername(ConnectSmsProvider.Connect, dgseamultiuser.CurrentRow.Cells("Username").Value.ToString, dgseamultiuser.CurrentRow.Cells("Domain").Value.ToString, False, lblseardp.Text, cbseaseatype.Text.ToString)
+            CheckUserName.Checkusername(ConnectSmsProvider.Connect, dgseamultiuser.CurrentRow.Cells("Username").Value.ToString, dgseamultiuser.CurrentRow.Cells("Domain").Value.ToString, False, lblseardp.Text, cbseaseatype.Text.ToString)
         End If
 
     End Sub
@@ -495,7 +495,7 @@ Public Class NewUi
             ' Unlike the user-name box, Enter here searches only when a user name has been typed.
             If Not tbseauname.Text = Nothing Then
                 tslbl.Text = "Searching for " & tbseauname.Text & " in " & cbdomlist.Text & " Domain"
-                Checkusername(ConnectSmsProvider.Connect, tbseauname.Text, cbdomlist.Text.ToString, True, lblseardp.Text, cbseaseatype.Text.ToString)
+                CheckUserName.Checkusername(ConnectSmsProvider.Connect, tbseauname.Text, cbdomlist.Text.ToString, True, lblseardp.Text, cbseaseatype.Text.ToString)
             End If
         End If
     End Sub
