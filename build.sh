@@ -19,3 +19,4 @@ mkdir -p "$host/system32" "$host/console" "$host/path"
 cp stubs/hostprogram.sh "$host/system32/mstsc.exe"
 cp stubs/hostprogram.sh "$host/console/CmRcViewer.exe"
 cp stubs/hostprogram.sh "$host/path/Explorer.exe "
+mkdir -p "$host/opener" && cp stubs/hostprogram.sh "$host/opener/xdg-open"   # the tests' opener (test.sh)

@@ -45,3 +45,21 @@ Friend Module Ui
         control.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(control, {args})
     End Sub
 End Module
+
+''' <summary>What the stand-in programs were asked to open (test.sh points STANDIN_LOG at a file).</summary>
+Friend Module StartedPrograms
+    Sub Forget()
+        IO.File.WriteAllText(Environment.GetEnvironmentVariable("STANDIN_LOG"), "")
+    End Sub
+
+    ''' <summary>The stand-ins' lines once one contains what is expected, or all of them after five seconds.</summary>
+    Function WaitFor(expected As String) As String
+        Dim lines = ""
+        For i = 1 To 50
+            lines = IO.File.ReadAllText(Environment.GetEnvironmentVariable("STANDIN_LOG"))
+            If lines.Contains(expected) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return lines
+    End Function
+End Module
