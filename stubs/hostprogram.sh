@@ -2,6 +2,6 @@
 # Stand-in for the Windows programs the buttons start (mstsc.exe, CmRcViewer.exe, Explorer.exe): prints its
 # name and what it was asked to open, on standard output and, where STANDIN_LOG names a file, there too.
 line="$(basename "$0") $*"
-echo "$line"
-[ -n "$STANDIN_LOG" ] && echo "$line" >> "$STANDIN_LOG"
+printf '%s\n' "$line"
+[ -n "$STANDIN_LOG" ] && printf '%s\n' "$line" >> "$STANDIN_LOG"
 exit 0

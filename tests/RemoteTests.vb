@@ -1,0 +1,118 @@
+Imports SystemQueryTool
+
+''' <summary>The Enter key, the remote buttons, the rdp command line and the links (jobs 2 to 6 by keyboard, 12 to 14).</summary>
+Public Class RemoteTests
+    Implements IDisposable
+
+    Private ReadOnly form As NewUi = OpenMainForm()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainForm()
+    End Sub
+
+    ''' <summary>Raises a key event while Enter is held on the X keyboard, where GetAsyncKeyState reads it.</summary>
+    Private Sub PressEnter(control As Control, eventName As String, args As EventArgs)
+        form.tabmain.SelectedIndex = If(control.FindForm() Is Nothing, 0, form.tabmain.SelectedIndex)
+        System.Diagnostics.Process.Start("xdotool", "keydown Return").WaitForExit()
+        Try
+            Raise(control, eventName, args)
+        Finally
+            System.Diagnostics.Process.Start("xdotool", "keyup Return").WaitForExit()
+        End Try
+    End Sub
+
+    Private Sub Type(box As Control, text As String)
+        form.tabmain.SelectedIndex = 0
+        box.Text = text
+    End Sub
+
+    Private Shared ReadOnly EnterDown As New KeyEventArgs(Keys.Enter)
+
+    <Fact>
+    Public Sub EnterInTheSearchBoxesSearchesAndOtherKeysDoNot()
+        Type(form.tbseacompname, "PC01")
+        Raise(form.tbseacompname, "KeyDown", New KeyEventArgs(Keys.A))
+        Assert.Equal("Ready for Search", form.tslbl.Text)
+        PressEnter(form.tbseacompname, "KeyDown", EnterDown)
+        Assert.Equal("PC01", form.lblresccomnameres.Text)
+        form.tbseacompname.Text = ""
+        Type(form.tbseasernum, "7XK2Q53")
+        PressEnter(form.tbseasernum, "KeyDown", EnterDown)
+        Assert.Equal("PC02", form.lblresccomnameres.Text)
+        form.tbseasernum.Text = ""
+        Type(form.tbseauname, "smith")
+        PressEnter(form.tbseauname, "KeyDown", EnterDown)
+        Assert.Equal("PC01", form.lblresccomnameres.Text)
+    End Sub
+
+    <Fact>
+    Public Sub EnterInTheDomainComboNeedsAUserNameAndEnterOnAGridRowPicksIt()
+        form.tslbl.Text = ""
+        PressEnter(form.cbdomlist, "KeyDown", EnterDown)
+        Assert.Equal("", form.tslbl.Text)
+        Type(form.tbseauname, "jones")
+        PressEnter(form.cbdomlist, "KeyDown", EnterDown)
+        Assert.True(form.panseamultiuser.Visible)
+        form.dgseamultiuser.CurrentCell = form.dgseamultiuser.Rows(0).Cells(0)
+        PressEnter(form.dgseamultiuser, "KeyDown", EnterDown)
+        Assert.Equal("PC03", form.lblresccomnameres.Text)
+        Type(form.tbseauname, "brown")
+        form.btseasearch.PerformClick()
+        form.dgseamulticomp.CurrentCell = form.dgseamulticomp.Rows(1).Cells(0)
+        PressEnter(form.dgseamulticomp, "KeyPress", New KeyPressEventArgs(ChrW(13)))
+        Assert.Equal("LT05", form.lblresccomnameres.Text)
+    End Sub
+
+    <Fact>
+    Public Sub RemoteButtonsStartTheirProgramsWithTheComputer()
+        Type(form.tbseacompname, "PC01")
+        form.btseasearch.PerformClick()
+        form.tcres.SelectedIndex = 1
+        Forget()
+        form.btrescrdp.PerformClick()
+        Assert.Contains("mstsc.exe /v:PC01", WaitFor("mstsc.exe"))
+        form.btresccon.PerformClick()
+        Assert.Contains("CmRcViewer.exe PC01", WaitFor("CmRcViewer.exe"))
+        form.cbresccshare.Text = "Scans"
+        form.btresccshare.PerformClick()
+        Assert.Contains("Explorer.exe  \\PC01\Scans", WaitFor("Explorer.exe"))
+        Assert.Equal("Connecting to \\PC01\Scans", form.tslbl.Text)
+        form.btrescclicent.PerformClick()
+        Assert.Equal("You might want to install SMS client Center", form.tslbl.Text)
+    End Sub
+
+    <Fact>
+    Public Sub FeedbackLinkAndLogoGoToTheOpener()
+        Forget()
+        Raise(form.LinkLabel1, "LinkClicked", New LinkLabelLinkClickedEventArgs(form.LinkLabel1.Links(0)))
+        Assert.Contains("xdg-open mailto:feedback@brightline.example", WaitFor("mailto"))
+        Raise(form.PictureBox1, "Click", EventArgs.Empty)
+        Assert.Contains("xdg-open www.brightline.example", WaitFor("www"))
+    End Sub
+
+    <Theory>
+    <InlineData("rdp")>
+    <InlineData("rdp primary")>
+    Public Sub RdpArgumentOpensTheSignedInUsersComputerAndCloses(arguments As String)
+        Dim start As New System.Diagnostics.ProcessStartInfo("mono", "SystemQueryTool.exe " & arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        start.EnvironmentVariables("USERDOMAIN") = "CORP"
+        start.EnvironmentVariables("USERNAME") = "JSMITH"
+        Using program = System.Diagnostics.Process.Start(start)
+            Dim output = program.StandardOutput.ReadToEndAsync()
+            Assert.True(program.WaitForExit(60000))
+            Assert.Contains("mstsc.exe /v:PC01", output.Result)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RdpWithSeveralComputersOpensThePickedOne()
+        form.lblseardp.Text = "True"
+        Type(form.tbseauname, "brown")
+        form.btseasearch.PerformClick()
+        Forget()
+        form.dgseamulticomp.CurrentCell = form.dgseamulticomp.Rows(1).Cells(0)
+        PressEnter(form.dgseamulticomp, "KeyPress", New KeyPressEventArgs(ChrW(13)))
+        Assert.Contains("mstsc.exe /v:LT05", WaitFor("mstsc.exe"))
+        Assert.False(form.Visible)
+    End Sub
+End Class
