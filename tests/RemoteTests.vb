@@ -94,7 +94,7 @@ Public Class RemoteTests
     <InlineData("rdp")>
     <InlineData("rdp primary")>
     Public Sub RdpArgumentOpensTheSignedInUsersComputerAndCloses(arguments As String)
-        Dim start As New System.Diagnostics.ProcessStartInfo("mono", "SystemQueryTool.exe " & arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim start As New System.Diagnostics.ProcessStartInfo("mono", "SystemQueryTool.exe " & arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
         start.EnvironmentVariables("USERDOMAIN") = "CORP"
         start.EnvironmentVariables("USERNAME") = "JSMITH"
         Using program = System.Diagnostics.Process.Start(start)
