@@ -140,19 +140,10 @@ Namespace System.DirectoryServices
     End Class
 
     Public Class SearchResultCollection
-        Implements IEnumerable(Of SearchResult)
-        Private ReadOnly results As List(Of SearchResult)
+        Inherits ObjectModel.ReadOnlyCollection(Of SearchResult)
         Friend Sub New(results As List(Of SearchResult))
-            Me.results = results
+            MyBase.New(results)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of SearchResult) Implements IEnumerable(Of SearchResult).GetEnumerator
-            Return results.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return results.GetEnumerator()
-        End Function
     End Class
 
     Public Class SearchResult
@@ -185,7 +176,6 @@ End Namespace
 Namespace System.DirectoryServices.AccountManagement
 
     Public Enum ContextType
-        Machine = 0
         Domain = 1
     End Enum
 

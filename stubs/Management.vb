@@ -6,12 +6,10 @@ Imports System.Text.RegularExpressions
 Namespace System.Management
 
     Public Enum ImpersonationLevel
-        [Default] = 0
         Impersonate = 3
     End Enum
 
     Public Enum AuthenticationLevel
-        [Default] = 0
         Packet = 4
     End Enum
 
@@ -73,27 +71,15 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObjectCollection
-        Implements IEnumerable(Of ManagementObject)
-        Private ReadOnly items As List(Of ManagementObject)
-
+        Inherits ObjectModel.ReadOnlyCollection(Of ManagementObject)
         Friend Sub New(items As List(Of ManagementObject))
-            Me.items = items
+            MyBase.New(items)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of ManagementObject) Implements IEnumerable(Of ManagementObject).GetEnumerator
-            Return items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return items.GetEnumerator()
-        End Function
     End Class
 
     Public Class PropertyData
-        Public ReadOnly Name As String
         Public ReadOnly Value As Object
-        Friend Sub New(name As String, value As Object)
-            Me.Name = name
+        Friend Sub New(value As Object)
             Me.Value = value
         End Sub
     End Class
@@ -107,7 +93,7 @@ Namespace System.Management
         Default Public ReadOnly Property Item(name As String) As PropertyData
             Get
                 If Not values.ContainsKey(name) Then Throw New ManagementException("Not found: " & name)
-                Return New PropertyData(name, values(name))
+                Return New PropertyData(values(name))
             End Get
         End Property
     End Class
