@@ -19,4 +19,8 @@ mkdir -p "$host/system32" "$host/console" "$host/path"
 cp stubs/hostprogram.sh "$host/system32/mstsc.exe"
 cp stubs/hostprogram.sh "$host/console/CmRcViewer.exe"
 cp stubs/hostprogram.sh "$host/path/Explorer.exe "
+# Client Center, and its Start Menu shortcut (a symbolic link) under the name the program looks for in its
+# working directory (Mono reads the Windows path as one file name); start.sh runs the program in that folder.
+mkdir -p "$host/clientcenter" && cp stubs/hostprogram.sh "$host/clientcenter/SCCMCliCtrWPF.exe"
+ln -sfn host/clientcenter/SCCMCliCtrWPF.exe "src/bin/Debug/net48/C:\ProgramData\Microsoft\Windows\Start Menu\Programs\Client Center for Configuration Manager 2012.lnk"
 mkdir -p "$host/opener" && cp stubs/hostprogram.sh "$host/opener/xdg-open"   # the tests' opener (test.sh)

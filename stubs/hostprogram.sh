@@ -1,5 +1,5 @@
 #!/bin/sh
-# Stand-in for the Windows programs the buttons start (mstsc.exe, CmRcViewer.exe, Explorer.exe): prints its
+# Stand-in for the Windows programs the buttons start (mstsc.exe, CmRcViewer.exe, Explorer.exe, SCCMCliCtrWPF.exe): prints its
 # name and what it was asked to open, on standard output and, where STANDIN_LOG names a file, there too.
 line="$(basename "$0") $*"
 printf '%s\n' "$line"

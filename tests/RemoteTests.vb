@@ -82,12 +82,28 @@ Public Class RemoteTests
     End Sub
 
     <Fact>
+    Public Sub ClientCentreStartsTheProgramOfItsShortcutWithTheComputer()
+        Type(form.tbseacompname, "PC01")
+        form.btseasearch.PerformClick()
+        form.tcres.SelectedIndex = 1
+        Forget()
+        Dim testDirectory = Environment.CurrentDirectory
+        Environment.CurrentDirectory = IO.Path.GetDirectoryName(Environment.GetEnvironmentVariable("systemroot")) ' the program's folder: build.sh lays the shortcut there
+        Try
+            form.btrescclicent.PerformClick()
+        Finally
+            Environment.CurrentDirectory = testDirectory
+        End Try
+        Assert.Contains("SCCMCliCtrWPF.exe PC01", WaitFor("SCCMCliCtrWPF.exe"))
+    End Sub
+
+    <Fact>
     Public Sub FeedbackLinkAndLogoGoToTheOpener()
         Forget()
         Raise(form.LinkLabel1, "LinkClicked", New LinkLabelLinkClickedEventArgs(form.LinkLabel1.Links(0)))
         Assert.Contains("xdg-open mailto:feedback@brightline.example", WaitFor("mailto"))
         Raise(form.PictureBox1, "Click", EventArgs.Empty)
-        Assert.Contains("xdg-open www.brightline.example", WaitFor("www"))
+        Assert.Contains("xdg-open http://www.brightline.example", WaitFor("www"))
     End Sub
 
     <Theory>
