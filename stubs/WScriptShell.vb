@@ -13,7 +13,7 @@ Public Class WshShell
 End Class
 
 Public Class WshShortcut
-    <DllImport("libc", SetLastError:=True)>
+    <DllImport("libc")>
     Private Shared Function readlink(path As String, buffer As Byte(), size As IntPtr) As IntPtr
     End Function
 
