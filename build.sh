@@ -3,16 +3,13 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 need=()
-for p in mono-complete xvfb xauth xdotool libx11-dev gcc xdg-utils; do
+for p in mono-complete xvfb xauth xdg-utils; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
 fi
 dotnet build tests/SystemQueryTool.Tests.vbproj -nologo -v q -clp:ErrorsOnly
-for out in src/bin/Debug/net48 tests/bin/Debug/net48; do
-  gcc -shared -fPIC -o "$out/libuser32.so" stubs/user32.c -lX11
-done
 # The programs the buttons start, where the code looks for them (stubs/env.sh points there).
 host=src/bin/Debug/net48/host
 mkdir -p "$host/system32" "$host/console" "$host/path"

@@ -36,7 +36,7 @@ Try
             Dim userPad As UserPrincipal = UserPrincipal.FindByIdentity(pc, DirectCast(objRootDSE.Properties("userPrincipalName").Value, String))
             hmdir = userPad.HomeDirectory
             ' The WinNT provider path needs a forward slash between domain and user.
-            Dim userDir As New DirectoryEntry("WinNT://" + usersam.Replace("\", "/"))
+            Dim userDir As New DirectoryEntry("WinNT://" + user.Replace("\", "/"))
             Dim aduser As ActiveDs.IADsUser = userDir.NativeObject
 
 

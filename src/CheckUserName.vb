@@ -61,7 +61,7 @@ Public Class CheckUserName
                         recompname2.Add(obj.Properties("SystemConsoleUser").stringvalue.ToString)
                     End If
 
-                ElseIf temp2 = dom And temp3 = uname And fuzzy = False Then
+                ElseIf temp2 = UCase(dom) And temp3 = UCase(uname) And fuzzy = False Then
                     reusid = obj.Properties("ResourceID").stringvalue.ToString
                     recompinfo.Add(reusid)
                     If recompname2.Contains(obj.Properties("SystemConsoleUser").stringvalue.ToString) = False Then
@@ -81,7 +81,7 @@ Public Class CheckUserName
                     If recompname2.Contains(obj.Properties("UniqueUserName").stringvalue.ToString) = False Then
                         recompname2.Add(obj.Properties("UniqueUserName").stringvalue.ToString)
                     End If
-                ElseIf temp2 = dom And temp3 = uname And fuzzy = False Then
+                ElseIf temp2 = UCase(dom) And temp3 = UCase(uname) And fuzzy = False Then
                     reusid = obj.Properties("ResourceID").stringvalue.ToString
                     recompinfo.Add(reusid)
                     If recompname2.Contains(obj.Properties("UniqueUserName").stringvalue.ToString) = False Then
@@ -100,6 +100,10 @@ Public Class CheckUserName
             Dim reocompinfo2s As List(Of String) = New List(Of String)
             If recompinfo.Count > 1 Then
                 For Each item In recompinfo
+                    ' Minutes and logons start empty for each computer, so none carry over from the
+                    ' computer before.
+                    retotm = Nothing
+                    renum = Nothing
                     ' The join returns one row per console user of the machine, and the check
                     ' below keeps minutes and logons only for the last logon user.
                     Dim results2 = connection.QueryProcessor.ExecuteQuery("select * from SMS_R_System join SMS_G_System_PC_BIOS on SMS_R_System.resourceid = SMS_G_System_PC_BIOS.resourceid join SMS_g_system_system_console_user on SMS_g_system_system_console_user.resourceID = SMS_R_System.resourceid where ResourceID = '" & item & "'")
@@ -132,7 +136,9 @@ Public Class CheckUserName
 
                         ' Each row is pipe-delimited as
                         ' user|computer|serial|minutes|logons|resourceID, for example
-                        ' DOM\JSMITH|PC01|ABC123|540|12|16777220.
+                        ' DOM\JSMITH|PC01|ABC123|540|12|16777220. A computer's later row replaces its
+                        ' earlier one, so each computer is listed once.
+                        reocompinfo2s.RemoveAll(Function(row) row.EndsWith("|" & reusid))
                         reocompinfo2s.Add(reusername & "|" & recompname & "|" & reserialno & "|" & retotm & "|" & renum & "|" & reusid)
                     Next
                 Next

@@ -107,7 +107,7 @@ Public Class GetSMSProvideData
                 Ipaddress = Ipaddress.Replace(",", "  ")
             End If
             ' MAC commas are only replaced when IP addresses were found.
-            If MACAddresses.Contains(",") Then
+            If MACAddresses <> Nothing AndAlso MACAddresses.Contains(",") Then
                 MACAddresses = MACAddresses.Replace(",", "  ")
             End If
         End If

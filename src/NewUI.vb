@@ -11,8 +11,8 @@ Public Class NewUi
 
     ''' <summary>
     ''' GetAsyncKeyState reads the live keyboard, not the event's key. Its result is nonzero when
-    ''' the key is down now, or when it was pressed since the last poll, so the "&lt;&gt; 0" tests
-    ''' below can also fire on the next key event after an earlier Enter.
+    ''' the key is down now, or when it was pressed since the last poll, so the key handlers below
+    ''' test the event's own key instead.
     ''' </summary>
     <DllImport("user32")> Private Shared Function GetAsyncKeyState(ByVal vKey As Integer) As Short
     End Function
@@ -90,7 +90,7 @@ Public Class NewUi
         End If
     End Sub
     Private Sub tbseauname_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tbseauname.KeyDown
-        If (GetAsyncKeyState(13) <> 0) Then
+        If e.KeyCode = Keys.Enter Then
             tslbl.Text = "Searching for " & tbseauname.Text & " in " & cbdomlist.Text & " Domain"
             CheckUserName.Checkusername(ConnectSmsProvider.Connect, tbseauname.Text, cbdomlist.Text.ToString, True, lblseardp.Text, cbseaseatype.Text.ToString)
         End If
@@ -106,7 +106,7 @@ Public Class NewUi
         Getcomsys(ConnectSmsProvider.Connect, "Name = '" & EscapeWql(dgseamulticomp.SelectedCells(0).Value.ToString) & "'", lblseardp.Text)
     End Sub
     Private Sub dgseamulticomp_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles dgseamulticomp.KeyPress
-        If (GetAsyncKeyState(13) <> 0) Then
+        If e.KeyChar = ChrW(13) Then
             panseamulticomp.Visible = False
             pansea.Visible = True
             tslbl.Text = "Searching for " & dgseamulticomp.SelectedCells(0).Value.ToString
@@ -146,6 +146,9 @@ Public Class NewUi
                 lblresuphnumres.Text = "No User found for Computer"
                 lblresumailres.Text = "No User found for Computer"
                 lblresuupnres.Text = "No User found for Computer"
+                lblresuhomeres.Text = "No User found for Computer"
+                btresurespwd.Enabled = False
+                btresuunlck.Enabled = False
                 tcres.SelectTab(1)
             End If
             If objresult(1).ToString = "" Then
@@ -206,18 +209,22 @@ Public Class NewUi
                 lblresccurusrres.Text = Currentusr.CheckCurrentUser(objresult(1).ToString)
 
                 lblrescpendres.Text = PendingReboot.Reboot(objresult(1).ToString)
-                ' Shares are appended without clearing, so they build up over several records
-                ' until Resetform clears the combo.
+                ' The combo is cleared first, so only this computer's shares are offered.
+                cbresccshare.Items.Clear()
                 For Each sharesitem As String In GetShares.GetShareList(objresult(1).ToString).Where(Function(item1) Not item1 = Nothing)
                     cbresccshare.Items.Add(sharesitem)
                 Next
                 cbresccshare.Enabled = True
             Else
-                ' The pending-reboot label is not written on this branch and keeps its earlier
-                ' text.
+                btrescclicent.Enabled = False
+                btresccon.Enabled = False
+                btresccshare.Enabled = False
+                btrescrdp.Enabled = False
+                cbresccshare.Enabled = False
                 lblrescadsiteres.Text = "Computer offline"
                 lblrescuptres.Text = "Computer offline"
                 lblresccurusrres.Text = "Computer offline"
+                lblrescpendres.Text = "Computer offline"
             End If
             tabmain.SelectTab(1)
             btrescopyall.Enabled = True
@@ -227,9 +234,9 @@ Public Class NewUi
         Next
     End Sub
     Private Sub btresccon_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btresccon.Click
-        ' Requires the SMS_ADMIN_UI_PATH variable set by the console install. The existence check
-        ' only covers a missing viewer under that path.
-        Dim str = Environment.GetEnvironmentVariable("SMS_ADMIN_UI_PATH").ToString
+        ' Requires the SMS_ADMIN_UI_PATH variable set by the console install. Without it, or without
+        ' the viewer under that path, the install hint shows.
+        Dim str = Environment.GetEnvironmentVariable("SMS_ADMIN_UI_PATH")
         If System.IO.File.Exists(str & "\CmRcViewer.exe") Then
             Shell(Environment.GetEnvironmentVariable("SMS_ADMIN_UI_PATH").ToString & "\CmRcViewer.exe " & lblresccomnameres.Text, AppWinStyle.MinimizedFocus, False)
         Else
@@ -294,14 +301,14 @@ Public Class NewUi
     End Sub
 
     Private Sub tbseacompname_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tbseacompname.KeyDown
-        If (GetAsyncKeyState(13) <> 0) Then
+        If e.KeyCode = Keys.Enter Then
             tslbl.Text = "Searching for " & tbseacompname.Text
             Getcomsys(ConnectSmsProvider.Connect, "Name = '" & EscapeWql(tbseacompname.Text) & "'", lblseardp.Text)
         End If
     End Sub
 
     Private Sub tbseasernum_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tbseasernum.KeyDown
-        If (GetAsyncKeyState(13) <> 0) Then
+        If e.KeyCode = Keys.Enter Then
             tslbl.Text = "Searching for " & tbseasernum.Text
             CheckSerialNum.Checkserialnum(ConnectSmsProvider.Connect, tbseasernum.Text, lblseardp.Text)
         End If
@@ -318,7 +325,7 @@ Public Class NewUi
 
     End Sub
     Private Sub dgseamultiuser_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgseamultiuser.KeyDown
-        If (GetAsyncKeyState(13) <> 0) Then
+        If e.KeyCode = Keys.Enter Then
             panseamultiuser.Visible = False
             pansea.Visible = True
             tbseauname.Text = dgseamultiuser.CurrentRow.Cells("Username").Value.ToString
@@ -487,11 +494,11 @@ Public Class NewUi
     End Sub
     Private Sub lblrescpendres_DoubleClick(sender As Object, e As EventArgs) Handles lblrescpendres.DoubleClick
         My.Computer.Clipboard.SetText(lblrescpendres.Text)
-        tslbl.Text = lblrescpend.Text & " Copied to the Clipboard"
+        tslbl.Text = My.Computer.Clipboard.GetText & " Copied to the Clipboard"
     End Sub
 
     Private Sub cbdomlist_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles cbdomlist.KeyDown
-        If (GetAsyncKeyState(13) <> 0) Then
+        If e.KeyCode = Keys.Enter Then
             ' Unlike the user-name box, Enter here searches only when a user name has been typed.
             If Not tbseauname.Text = Nothing Then
                 tslbl.Text = "Searching for " & tbseauname.Text & " in " & cbdomlist.Text & " Domain"

@@ -26,6 +26,7 @@ Public Class DirectoryTests
         Assert.Equal("john.smith@brightline.example", form.lblresumailres.Text)
         Assert.Equal("jsmith@corp.brightline.example", form.lblresuupnres.Text)
         Assert.Equal("\\FS01\home$\jsmith", form.lblresuhomeres.Text)
+        Assert.StartsWith(form.lblresupasexres.Text & "|Not Locked out|", CheckPwd.Checkpwd("WinNT://CORP/jsmith"))
         SearchComputer("ADM01")
         Assert.Equal("No Number Listed in AD", form.lblresuphnumres.Text)
         Assert.Equal("No Email address listed in AD", form.lblresumailres.Text)

@@ -10,15 +10,10 @@ Public Class RemoteTests
         CloseMainForm()
     End Sub
 
-    ''' <summary>Raises a key event while Enter is held on the X keyboard, where GetAsyncKeyState reads it.</summary>
+    ''' <summary>Raises the Enter key's event on a control, on the tab that shows it.</summary>
     Private Sub PressEnter(control As Control, eventName As String, args As EventArgs)
         form.tabmain.SelectedIndex = If(control.FindForm() Is Nothing, 0, form.tabmain.SelectedIndex)
-        System.Diagnostics.Process.Start("xdotool", "keydown Return").WaitForExit()
-        Try
-            Raise(control, eventName, args)
-        Finally
-            System.Diagnostics.Process.Start("xdotool", "keyup Return").WaitForExit()
-        End Try
+        Raise(control, eventName, args)
     End Sub
 
     Private Sub Type(box As Control, text As String)
@@ -73,6 +68,14 @@ Public Class RemoteTests
         Assert.Contains("mstsc.exe /v:PC01", WaitFor("mstsc.exe"))
         form.btresccon.PerformClick()
         Assert.Contains("CmRcViewer.exe PC01", WaitFor("CmRcViewer.exe"))
+        Dim consolePath = Environment.GetEnvironmentVariable("SMS_ADMIN_UI_PATH")
+        Environment.SetEnvironmentVariable("SMS_ADMIN_UI_PATH", Nothing)
+        Try
+            form.btresccon.PerformClick()
+        Finally
+            Environment.SetEnvironmentVariable("SMS_ADMIN_UI_PATH", consolePath)
+        End Try
+        Assert.Equal("You might want to install SCCM 2012 to use Remote Control", form.tslbl.Text)
         form.cbresccshare.Text = "Scans"
         form.btresccshare.PerformClick()
         Assert.Contains("Explorer.exe  \\PC01\Scans", WaitFor("Explorer.exe"))
@@ -107,12 +110,12 @@ Public Class RemoteTests
     End Sub
 
     <Theory>
-    <InlineData("rdp")>
-    <InlineData("rdp primary")>
-    Public Sub RdpArgumentOpensTheSignedInUsersComputerAndCloses(arguments As String)
+    <InlineData("rdp", "JSMITH")>
+    <InlineData("rdp primary", "jsmith")>
+    Public Sub RdpArgumentOpensTheSignedInUsersComputerAndCloses(arguments As String, userName As String)
         Dim start As New System.Diagnostics.ProcessStartInfo("mono", "SystemQueryTool.exe " & arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
         start.EnvironmentVariables("USERDOMAIN") = "CORP"
-        start.EnvironmentVariables("USERNAME") = "JSMITH"
+        start.EnvironmentVariables("USERNAME") = userName
         Using program = System.Diagnostics.Process.Start(start)
             Dim output = program.StandardOutput.ReadToEndAsync()
             Assert.True(program.WaitForExit(60000))

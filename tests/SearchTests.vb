@@ -117,10 +117,15 @@ Public Class SearchTests
 
     <Fact>
     Public Sub PrimaryDeviceAndConsoleCountSearchTheirOwnClasses()
+        SearchUser("brown", "Console Count")
+        Assert.Equal({"CORP\MBROWN", "corp\MBROWN-ADM"}, form.dgseamultiuser.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(0).Value & "\" & r.Cells(1).Value).ToArray())
+        form.dgseamultiuser.CurrentCell = form.dgseamultiuser.Rows(1).Cells(0)
+        Raise(form.dgseamultiuser, "DoubleClick", EventArgs.Empty)
+        Assert.Equal("LT05", form.lblresccomnameres.Text)
+        form.tabmain.SelectedIndex = 0
+        form.btseareset.PerformClick()
         SearchUser("brown", "Primary Device")
         Assert.Equal("LT05", form.lblresccomnameres.Text)
-        SearchUser("brown", "Console Count")
-        Assert.Equal({"PC02", "LT05"}, form.dgseamulticomp.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(0).Value).ToArray())
     End Sub
 
     <Fact>
