@@ -199,7 +199,7 @@ Public Class NewUi
             End If
             ' The live WMI-style queries and the remote-action buttons are enabled only when the
             ' computer answers a ping.
-            If Ping.m(objresult(1).ToString) Then
+            If Ping.PingComputer(objresult(1).ToString) Then
                 btrescclicent.Enabled = True
                 btresccon.Enabled = True
                 btresccshare.Enabled = True

@@ -1,27 +1,27 @@
 Public Class Ping
 
-    Public Shared Function m(ByVal instring As String)
-        Dim objet2, objEnum2
+    Public Shared Function PingComputer(ByVal instring As String)
+        Dim wmiService, pingResults
         
         Try
-            m = False
+            PingComputer = False
 
-            objet2 = GetObject("winmgmts:{impersonationLevel=impersonate}")
+            wmiService = GetObject("winmgmts:{impersonationLevel=impersonate}")
             ' Backslashes and single quotes are escaped so the address stays inside the WQL string
             ' literal.
-            objEnum2 = objet2.ExecQuery("select * from Win32_PingStatus where address = '" & instring.Replace("\", "\\").Replace("'", "\'") & "'")
-            For Each objret In objEnum2
+            pingResults = wmiService.ExecQuery("select * from Win32_PingStatus where address = '" & instring.Replace("\", "\\").Replace("'", "\'") & "'")
+            For Each objret In pingResults
                 If objret.StatusCode <> 0 Then
-                    m = False
+                    PingComputer = False
                 Else
-                    m = True
+                    PingComputer = True
                 End If
             Next
 
         Catch
 
             ' Any WMI failure counts as not reachable instead of raising an error.
-            m = False
+            PingComputer = False
 
         End Try
 
