@@ -273,10 +273,10 @@ End Class
 Public Class GetADSite
 
     Shared Function GetAdSite(strcomputer As String) As String
-        Dim rt As New ConnectionOptions()
+        Dim options As New ConnectionOptions()
         Dim adsiteName As String = ""
 
-        With rt
+        With options
             .Impersonation = ImpersonationLevel.Impersonate
             .Authentication = AuthenticationLevel.Packet
 
@@ -286,7 +286,7 @@ Public Class GetADSite
 
             ' This namespace belongs to the Configuration Manager client; if it is absent or the
             ' host is unreachable, the Catch returns the message below.
-            Dim scope As New ManagementScope("\\" + strcomputer + "\root\ccm\invagt", rt)
+            Dim scope As New ManagementScope("\\" + strcomputer + "\root\ccm\invagt", options)
             Dim query As New ObjectQuery("Select * from ADSiteName")
             Dim search As New ManagementObjectSearcher(scope, query)
             For Each WmiObject As ManagementBaseObject In search.Get()

@@ -66,8 +66,8 @@ Public Class ConnectSmsProvider
         ' management point is used instead.
         If NewUi.lblsmsproviderserver.Text = "Lazysmsprovider" Then
             Try
-                Dim fff As New ManagementObjectSearcher("root\ccm", "Select * from SMS_Authority")
-                For Each rw In fff.Get()
+                Dim searcher As New ManagementObjectSearcher("root\ccm", "Select * from SMS_Authority")
+                For Each rw In searcher.Get()
                     smsprov = rw("CurrentManagementPoint").ToString
                 Next
             Catch ex As Exception

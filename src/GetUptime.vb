@@ -5,40 +5,40 @@ Public Class GetUptime
     ''' </summary>
     Public Shared Function getuptime(ByVal strcomputer As String) As String
         ' connection options 
-        Dim Counters As New ConnectionOptions
+        Dim options As New ConnectionOptions
         Dim scope As ManagementScope
         Dim FinalTime As String
 
         ' Set Variables
-        Dim StartTime As String = ""
+        Dim SampleTime As String = ""
         Dim Freq As String = ""
-        Dim UpTimeA As String = ""
-        Dim UpTimeAndFreq As Long = 0
+        Dim SystemUpTime As String = ""
+        Dim UpTimeSeconds As Long = 0
 
-        Counters.Impersonation = ImpersonationLevel.Impersonate
-        Counters.Authentication = AuthenticationLevel.Packet
+        options.Impersonation = ImpersonationLevel.Impersonate
+        options.Authentication = AuthenticationLevel.Packet
         ' Connect to computer 
         Try
-            scope = New ManagementScope("\\" & strcomputer & "\root\cimv2", Counters)
+            scope = New ManagementScope("\\" & strcomputer & "\root\cimv2", options)
             ' Create Query Object to be used 
             Dim objQueryPerformance As New ObjectQuery("select * from Win32_PerfRawData_PerfOS_System")
             ' Create search object and add query to search and connection 
             Dim objSearcher As New ManagementObjectSearcher(scope, objQueryPerformance)
 
-            ' Store results from search in var 'count' /just naming collection uptime search results for next step
-            Dim count As ManagementObjectCollection
-            count = objSearcher.Get()
+            ' Store results from search
+            Dim uptimeResults As ManagementObjectCollection
+            uptimeResults = objSearcher.Get()
 
-            ' Loop through each item in count collection and read its properties
-            For Each item As ManagementObject In count
-                StartTime = item("Timestamp_Object").ToString
+            ' Loop through each item in the collection and read its properties
+            For Each item As ManagementObject In uptimeResults
+                SampleTime = item("Timestamp_Object").ToString
                 Freq = item("Frequency_Object").ToString
-                UpTimeA = item("SystemUpTime").ToString
+                SystemUpTime = item("SystemUpTime").ToString
             Next
             ' Calculate uptime in seconds 
-            UpTimeAndFreq = Convert.ToInt64(((Double.Parse(StartTime)) - (Double.Parse(UpTimeA))) / (Double.Parse(Freq)))
+            UpTimeSeconds = Convert.ToInt64(((Double.Parse(SampleTime)) - (Double.Parse(SystemUpTime))) / (Double.Parse(Freq)))
             'convert time to days ,Hrs, min syntax using convert time function 
-            FinalTime = ConvertTime.ConvertNow(UpTimeAndFreq)
+            FinalTime = ConvertTime.ConvertNow(UpTimeSeconds)
 
         Catch
             FinalTime = "Machine is inaccessable"
