@@ -13,11 +13,11 @@ Public Class GetSMSProvideData
         Dim colcomdata As New List(Of String)
 
         ' Place variables for properties that do not need additional processing                        
-        Dim RID As String = Nothing
+        Dim DistinguishedName As String = Nothing
         Dim CompModel As String = Nothing
         Dim CompManufacturer As String = Nothing
         Dim LogonUser As String = Nothing
-        Dim LogonUser1 As String = Nothing
+        Dim AlternateLogonUser As String = Nothing
         Dim SerialNum As String = Nothing
         Dim compname As String = Nothing
         Dim ResID As String = Nothing
@@ -32,7 +32,7 @@ Public Class GetSMSProvideData
             Dim SysItemVariable As Object = queryResult.properties("SMS_R_System").objectvalue
             ' Get ResourceID 
             ResID = CType(SysItemVariable.Properties("ResourceID"), PropertyData).Value
-            RID = CType(SysItemVariable.Properties("DistinguishedName"), PropertyData).Value
+            DistinguishedName = CType(SysItemVariable.Properties("DistinguishedName"), PropertyData).Value
 
             ' Get IP addresses                   
             Ipaddress = CType(CType(SysItemVariable.Properties("IPAddresses"), PropertyData).Value, IEnumerable).Cast(Of Object)().Aggregate(Of String)(Ipaddress, Function(current, resip) current & "," & resip.ToString())
@@ -47,25 +47,24 @@ Public Class GetSMSProvideData
                 ' value such as "DOMAIN\".
                 LogonUser = CType(SysItemVariable.Properties("LastLogonUserDomain"), PropertyData).Value & "\" & CType(SysItemVariable.Properties("LastLogonUserName"), PropertyData).Value
             End If
-            ' A missing or empty OU array throws here, and an empty last entry sets testou. Both
+            ' A missing or empty OU array throws here, and an empty last entry is tested below. Both
             ' fall back to the last container name, which is not guarded and can throw out of this
             ' sub.
             Try
                 Dim ouNames() As String = CType(SysItemVariable.Properties("SystemOUName"), PropertyData).Value
-                OU = ouNames(CType(CType(SysItemVariable.Properties("SystemOUName"), PropertyData).Value, String()).Length - 1)
-                Dim testou As Boolean = OU = Nothing
-                If testou = True Then
-                    Dim blah() As String = CType(SysItemVariable.Properties("SystemContainerName"), PropertyData).Value
-                    OU = blah(CType(CType(SysItemVariable.Properties("SystemContainerName"), PropertyData).Value, String()).Length - 1)
+                OU = ouNames(ouNames.Length - 1)
+                If OU = Nothing Then
+                    Dim containerNames() As String = CType(SysItemVariable.Properties("SystemContainerName"), PropertyData).Value
+                    OU = containerNames(containerNames.Length - 1)
                 End If
             Catch ex As Exception
-                Dim blah() As String = CType(SysItemVariable.Properties("SystemContainerName"), PropertyData).Value
-                OU = blah(CType(CType(SysItemVariable.Properties("SystemContainerName"), PropertyData).Value, String()).Length - 1)
+                Dim containerNames() As String = CType(SysItemVariable.Properties("SystemContainerName"), PropertyData).Value
+                OU = containerNames(containerNames.Length - 1)
 
             End Try
             ' Get Alternate logon from Computer System
             Dim SMSGCompSys As Object = queryResult.properties("SMS_G_System_COMPUTER_SYSTEM").objectvalue
-            LogonUser1 = CType(SMSGCompSys.Properties("UserName"), PropertyData).Value
+            AlternateLogonUser = CType(SMSGCompSys.Properties("UserName"), PropertyData).Value
 
             CompModel = CType(SMSGCompSys.Properties("Model"), PropertyData).Value
             CompManufacturer = CType(SMSGCompSys.Properties("Manufacturer"), PropertyData).Value
@@ -74,8 +73,8 @@ Public Class GetSMSProvideData
             Dim BiosItemVariable As Object = queryResult.properties("SMS_G_System_PC_BIOS").objectvalue
             SerialNum = CType(BiosItemVariable.Properties("SerialNumber"), PropertyData).Value
 
-            Dim OSversion As Object = queryResult.properties("SMS_G_System_OPERATING_SYSTEM").objectvalue
-            OS = CType(OSversion.Properties("caption"), PropertyData).Value
+            Dim OSItemVariable As Object = queryResult.properties("SMS_G_System_OPERATING_SYSTEM").objectvalue
+            OS = CType(OSItemVariable.Properties("caption"), PropertyData).Value
 
             ' Any other SystemType, including an empty one, is labelled x86.
             If CType(SMSGCompSys.Properties("SystemType"), PropertyData).Value = "x64-based PC" Then
@@ -95,8 +94,8 @@ Public Class GetSMSProvideData
         ' Remove trailing comma if added on to the front of the list object
         If Ipaddress <> Nothing Then
             If Ipaddress.Contains(":") Then
-                Dim test() As String = Split(Ipaddress, ",")
-                Ipaddress = test.Where(Function(ipadd) ipadd.Contains(":") = False).Aggregate(Of String)(Nothing, Function(current, ipadd) current & "," & ipadd)
+                Dim addresses() As String = Split(Ipaddress, ",")
+                Ipaddress = addresses.Where(Function(ipadd) ipadd.Contains(":") = False).Aggregate(Of String)(Nothing, Function(current, ipadd) current & "," & ipadd)
             End If
             If Ipaddress.StartsWith(",,") Then
                 Ipaddress = Ipaddress.Substring(2, Ipaddress.Length - 2)
@@ -114,10 +113,10 @@ Public Class GetSMSProvideData
 
         ' The inventory UserName is used only when no last-logon value was read.
         If LogonUser = Nothing Then
-            LogonUser = LogonUser1
+            LogonUser = AlternateLogonUser
         End If
         ' Fields are positional, so reordering them changes what each slot holds.
-        colcomdata.Add(LogonUser & "|" & compname & "|" & SerialNum & "|" & CompModel & "|" & MACAddresses & "|" & ResID & "|" & RID & "|" & Ipaddress & "|" & CompManufacturer & "|" & OU & "|" & OS)
+        colcomdata.Add(LogonUser & "|" & compname & "|" & SerialNum & "|" & CompModel & "|" & MACAddresses & "|" & ResID & "|" & DistinguishedName & "|" & Ipaddress & "|" & CompManufacturer & "|" & OU & "|" & OS)
         FillForm.FillFormboxes(colcomdata, "comp", RDP)
     End Sub
 End Class
