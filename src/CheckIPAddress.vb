@@ -5,13 +5,11 @@ Public Class CheckIPAddress
 
     Public Shared Sub Checkipaddress(ByVal ipadd As String, ByVal connection As WqlConnectionManager)
         Dim Query As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_G_System_NETWORK_ADAPTER_CONFIGURATION where SMS_G_System_NETWORK_ADAPTER_CONFIGURATION.IPAddress like '%" & EscapeWql(ipadd) & "%'")
-        Dim resources1 As Object
-        Dim retid = CType(Nothing, String)
+        Dim retid As String = Nothing
         ' Each matching adapter overwrites retid, so when several match, the last row returned
         ' wins.
         For Each resources As Object In Query
-            resources1 = resources
-            retid = resources1.Properties("ResourceID").stringvalue.ToString
+            retid = resources.Properties("ResourceID").stringvalue.ToString
         Next
         ' No matching row leaves retid as Nothing, and a message is shown instead of the details.
         If retid = Nothing Then

@@ -5,12 +5,10 @@ Public Class CheckMAC
 
     Public Shared Sub FindByMac(ByVal mac As String, ByVal connection As WqlConnectionManager)
         Dim Query As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_G_System_NETWORK_ADAPTER_CONFIGURATION where SMS_G_System_NETWORK_ADAPTER_CONFIGURATION.MACAddress like '%" & EscapeWql(mac) & "%'")
-        Dim resources1 As Object
         Dim retid As String = ""
         ' When several adapters match, the last row returned supplies the ResourceID.
         For Each resources As Object In Query
-            resources1 = resources
-            retid = resources1.Properties("ResourceID").stringvalue.ToString
+            retid = resources.Properties("ResourceID").stringvalue.ToString
         Next
         ' With no match, retid stays empty and Getcomsys is still called with ResourceID = ''.
         GetSMSProvideData.Getcomsys(connection, "ResourceID = '" & retid & "'", False)

@@ -5,25 +5,22 @@ Public Class GetOS
 
     Public Shared Function GetOSver(ByVal comname As String, ByVal connection As WqlConnectionManager) As String
         Dim version As String = ""
-        Dim resid = CType("", String)
-        Dim type = CType("", String)
+        Dim resid As String = ""
+        Dim type As String = ""
 
         ' If no system has this name, resid stays empty and both later queries filter on
         ' ResourceID = ''.
         Dim ressys As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_R_System where SMS_R_System.Name = '" & EscapeWql(comname) & "'")
         For Each resources As Object In ressys
-            Dim resources1 As Object = resources
-            resid = resources1.Properties("ResourceID").stringvalue.ToString
+            resid = resources.Properties("ResourceID").stringvalue.ToString
         Next
         Dim getosname As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_G_System_OPERATING_SYSTEM where SMS_G_System_OPERATING_SYSTEM.ResourceID = '" & resid & "'")
         For Each resources As Object In getosname
-            Dim resources1 As Object = resources
-            version = resources1.Properties("caption").stringvalue.ToString
+            version = resources.Properties("caption").stringvalue.ToString
         Next
         Dim getsystype As IResultObject = connection.QueryProcessor.ExecuteQuery("select * from SMS_G_System_COMPUTER_SYSTEM where SMS_G_System_COMPUTER_SYSTEM.ResourceID = '" & resid & "'")
         For Each resources As Object In getsystype
-            Dim resources1 As Object = resources
-            type = resources1.Properties("SystemType").stringvalue.ToString
+            type = resources.Properties("SystemType").stringvalue.ToString
         Next
         ' The comparison ignores case, and other SystemType values are appended unchanged. The
         ' leading space separates the type from the caption, as in "<caption> x64".
