@@ -63,15 +63,15 @@ Public Class GetDomains
 
     Shared Function Getdoms() As List(Of String)
         Dim con As WqlConnectionManager = ConnectSmsProvider.Connect()
-        Dim sb As New List(Of String)()
-        Dim distinctg As New List(Of String)()
+        Dim siteDomains As New List(Of String)()
+        Dim searchDomains As New List(Of String)()
         ' Domains are taken from the last-logon data on the site server; duplicates are skipped
         ' again below in case the server returns the same value twice.
         Dim res As IResultObject = con.QueryProcessor.ExecuteQuery("select distinct LastLogonUserDomain from SMS_R_System")
 
         For Each item In res
-            If Not sb.Contains(item.Properties("LastLogonUserDomain").StringValue) Then
-                sb.Add(item.Properties("LastLogonUserDomain").StringValue)
+            If Not siteDomains.Contains(item.Properties("LastLogonUserDomain").StringValue) Then
+                siteDomains.Add(item.Properties("LastLogonUserDomain").StringValue)
             End If
         Next
 
@@ -88,9 +88,9 @@ Public Class GetDomains
                     ' Only the first label is compared, uppercased and case-sensitive:
                     ' "corp.example.com" becomes "CORP" and is kept only if the site server
                     ' reported "CORP" exactly.
-                    If sb.Contains(UCase(splited(0))) Then
-                        If Not distinctg.Contains(UCase(splited(0))) Then
-                            distinctg.Add(UCase(splited(0)))
+                    If siteDomains.Contains(UCase(splited(0))) Then
+                        If Not searchDomains.Contains(UCase(splited(0))) Then
+                            searchDomains.Add(UCase(splited(0)))
                         End If
                     End If
 
@@ -100,7 +100,7 @@ Public Class GetDomains
             End Try
         Next
 
-        Return distinctg
+        Return searchDomains
 
     End Function
 
@@ -229,7 +229,7 @@ Public Class GetBdeKeys
             ' Recovery entries sit below the computer object, hence the subtree search rooted at
             ' its LDAP path.
             _searcher.SearchRoot = New DirectoryServices.DirectoryEntry(strComputerObjectLdap)
-            _searcher.PageSize = "1000"
+            _searcher.PageSize = 1000
             _searcher.Filter = "(&(objectClass=msFVE-RecoveryInformation))"
             _searcher.SearchScope = DirectoryServices.SearchScope.Subtree
 
@@ -313,13 +313,13 @@ Public Class FillForm
         If type = "comp" Then
             NewUi.dgseamulticomp.Rows.Clear()
 
-            Dim compname As String = Nothing
-            Dim domuser As String = Nothing
-            Dim corpuser As String = Nothing
-            Dim sitecode As String = Nothing
-            Dim ipaddress As String = Nothing
-            Dim adsite As String = Nothing
-            Dim addsitearray As New List(Of String)()
+            Dim logonUser As String = Nothing
+            Dim computer As String = Nothing
+            Dim serial As String = Nothing
+            Dim resourceId As String = Nothing
+            Dim minutes As String = Nothing
+            Dim logons As String = Nothing
+            Dim listedComputers As New List(Of String)()
             If detailsin.Count = 1 Then
                 If RDP Then
                     ' With a single record and RDP set, the second pipe field is passed to mstsc
@@ -333,39 +333,39 @@ Public Class FillForm
                 NewUi.Sinfillform(detailsin)
             Else
 
-                For Each sb In detailsin
+                For Each record In detailsin
                     ' Records must have at least six pipe fields:
-                    ' name|domuser|corpuser|ip|adsite|sitecode; fewer throw an index error.
-                    Dim fillstring As Object = Split(sb.ToString(), "|")
+                    ' user|computer|serial|minutes|logons|resourceID; fewer throw an index error.
+                    Dim fields As Object = Split(record.ToString(), "|")
 
-                    compname = fillstring(0).ToString
-                    domuser = fillstring(1).ToString
-                    corpuser = fillstring(2).ToString
-                    ipaddress = fillstring(3).ToString
-                    adsite = fillstring(4).ToString
-                    sitecode = fillstring(5).ToString
+                    logonUser = fields(0).ToString
+                    computer = fields(1).ToString
+                    serial = fields(2).ToString
+                    minutes = fields(3).ToString
+                    logons = fields(4).ToString
+                    resourceId = fields(5).ToString
 
-                    ' A row is added only for the first record with a given domuser; later records
+                    ' A row is added only for the first record with a given computer; later records
                     ' with the same value are dropped.
-                    If addsitearray.Count > 0 Then
+                    If listedComputers.Count > 0 Then
                         Dim cntr As Integer = 0
-                        For Each adrw As String In addsitearray
-                            If adrw = domuser Then
+                        For Each listed As String In listedComputers
+                            If listed = computer Then
                                 cntr = cntr + 1
                             End If
 
                         Next
                         If cntr = 0 Then
-                            NewUi.dgseamulticomp.Rows.Add(domuser, compname, corpuser, adsite, ipaddress, sitecode)
+                            NewUi.dgseamulticomp.Rows.Add(computer, logonUser, serial, logons, minutes, resourceId)
                         End If
 
 
                     Else
-                        NewUi.dgseamulticomp.Rows.Add(domuser, compname, corpuser, adsite, ipaddress, sitecode)
+                        NewUi.dgseamulticomp.Rows.Add(computer, logonUser, serial, logons, minutes, resourceId)
                     End If
-                    addsitearray.Add(domuser)
-                    domuser = Nothing
-                    corpuser = Nothing
+                    listedComputers.Add(computer)
+                    computer = Nothing
+                    serial = Nothing
 
 
 
@@ -377,8 +377,8 @@ Public Class FillForm
                 NewUi.dgseamulticomp.AutoResizeColumns()
                 NewUi.panseamultiuser.Visible = False
                 NewUi.dgseamulticomp.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
-                ' compname holds the last record's name here.
-                NewUi.tslbl.Text = "Multiple computer result for " + compname
+                ' logonUser holds the last record's user here.
+                NewUi.tslbl.Text = "Multiple computer result for " + logonUser
 
             End If
 
@@ -387,8 +387,8 @@ Public Class FillForm
                 NewUi.dgseamultiuser.Rows.Clear()
                 Dim user As Object
 
-                For Each sb In detailsin
-                    user = Split(sb.ToString, "\")
+                For Each record In detailsin
+                    user = Split(record.ToString, "\")
                     Dim dom As String = user(0).ToString
                     Dim usernameq As String = UCase(user(1).ToString)
                     NewUi.dgseamultiuser.Rows.Add(dom, usernameq)
