@@ -24,23 +24,23 @@ Try
             Dim objTrans As Object = CreateObject("NameTranslate")        'Create a name translation object.
             objTrans.Init(3, "") 'First param = 3 = ADS_NAME_TYPE_NT4    Second param is the NT Domain name, or blank if Current Domain
             objTrans.Set(3, user)   '(3) = ADS_NAME_TYPE_NT4
-            Dim UPNuser As String = objTrans.Get(1) ' Get the Account UPN, which will be UserPrincipalName (1) = ADS_NAME_TYPE_USER_PRINCIPAL_NAME
+            Dim userDN As String = objTrans.Get(1) ' Get the account's distinguished name (1) = ADS_NAME_TYPE_1779
 
-            Dim objRootDSE As New DirectoryEntry("LDAP://" + UPNuser)
+            Dim userEntry As New DirectoryEntry("LDAP://" + userDN)
 
-            Email = DirectCast(objRootDSE.Properties("Mail").Value, String)
-            UPN = DirectCast(objRootDSE.Properties("userPrincipalName").Value, String)
+            Email = DirectCast(userEntry.Properties("Mail").Value, String)
+            UPN = DirectCast(userEntry.Properties("userPrincipalName").Value, String)
 
-            Phone = DirectCast(objRootDSE.Properties("telephoneNumber").Value, String)
+            Phone = DirectCast(userEntry.Properties("telephoneNumber").Value, String)
             Dim pc As New PrincipalContext(ContextType.Domain)
-            Dim userPad As UserPrincipal = UserPrincipal.FindByIdentity(pc, DirectCast(objRootDSE.Properties("userPrincipalName").Value, String))
-            hmdir = userPad.HomeDirectory
+            Dim userAccount As UserPrincipal = UserPrincipal.FindByIdentity(pc, DirectCast(userEntry.Properties("userPrincipalName").Value, String))
+            hmdir = userAccount.HomeDirectory
             ' The WinNT provider path needs a forward slash between domain and user.
             Dim userDir As New DirectoryEntry("WinNT://" + user.Replace("\", "/"))
             Dim aduser As ActiveDs.IADsUser = userDir.NativeObject
 
 
-            If (userPad.PasswordNeverExpires = True) Then
+            If (userAccount.PasswordNeverExpires = True) Then
                 pwdexp = "Password does not Expire"
             Else
                 pwdexp = aduser.PasswordExpirationDate.ToString
@@ -48,7 +48,7 @@ Try
             End If
 
             ' Any recorded lockout time counts as locked out; lockout duration is not checked.
-            If userPad.AccountLockoutTime Is Nothing Then
+            If userAccount.AccountLockoutTime Is Nothing Then
                 lockedout = "Not Locked out"
             Else
                 lockedout = "Locked out"

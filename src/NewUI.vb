@@ -19,7 +19,7 @@ Public Class NewUi
     Private Sub NewUI_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim parg As ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
         Dim rdpud As Boolean = False
-        Dim rdpls As Boolean = False
+        Dim rdpPrimary As Boolean = False
         Dim rdpdo As String = Nothing
         Dim rdpun As String = Nothing
         If parg.Count > 0 Then
@@ -32,14 +32,14 @@ Public Class NewUi
                     rdpun = Environment.GetEnvironmentVariable("USERNAME").ToString
                 End If
                 If UCase(parg(argindex)).Contains("PRIMARY") Then
-                    rdpls = True
+                    rdpPrimary = True
                 End If
             Next
         End If
         ' The hidden label keeps the RDP flag as the text "True" or "False", so every later search
         ' passes the same flag.
         lblseardp.Text = rdpud
-        If rdpls = True Then
+        If rdpPrimary = True Then
             cbseaseatype.Text = "Primary Device"
         Else
             cbseaseatype.Text = "Last User Logon"
@@ -106,7 +106,7 @@ Public Class NewUi
         Getcomsys(ConnectSmsProvider.Connect, "Name = '" & EscapeWql(dgseamulticomp.SelectedCells(0).Value.ToString) & "'", lblseardp.Text)
     End Sub
     Private Sub dgseamulticomp_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles dgseamulticomp.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             panseamulticomp.Visible = False
             pansea.Visible = True
             tslbl.Text = "Searching for " & dgseamulticomp.SelectedCells(0).Value.ToString
@@ -336,7 +336,7 @@ Public Class NewUi
     End Sub
     Private Sub btresurespwd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btresurespwd.Click
         tslbl.Text = "Unlocking " & lblresuunameres.Text & " User account"
-        ResetAdpwd.Unlock(lblresuunameres.Text)
+        ResetAdpwd.ResetPassword(lblresuunameres.Text)
     End Sub
     Private Sub Resetform()
         tslbl.Text = "Reseting form"

@@ -7,10 +7,10 @@ Public Class ResetAdpwd
 
 
     ''' <summary>
-    ''' Despite the name, this resets the password to a random 16-character value. It does nothing
-    ''' when no account matches struser.
+    ''' Resets the password to a random 16-character value. It does nothing when no account matches
+    ''' struser.
     ''' </summary>
-    Public Shared Sub Unlock(ByVal struser)
+    Public Shared Sub ResetPassword(ByVal struser)
 
         Using ctx As New PrincipalContext(ContextType.Domain)
             Using user As Principal = Principal.FindByIdentity(ctx, struser)
