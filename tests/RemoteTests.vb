@@ -54,7 +54,7 @@ Public Class RemoteTests
         Type(form.tbseauname, "brown")
         form.btseasearch.PerformClick()
         form.dgseamulticomp.CurrentCell = form.dgseamulticomp.Rows(1).Cells(0)
-        PressEnter(form.dgseamulticomp, "KeyPress", New KeyPressEventArgs(ChrW(13)))
+        PressEnter(form.dgseamulticomp, "KeyPress", New KeyPressEventArgs(ControlChars.Cr))
         Assert.Equal("LT05", form.lblresccomnameres.Text)
     End Sub
 
@@ -130,7 +130,7 @@ Public Class RemoteTests
         form.btseasearch.PerformClick()
         Forget()
         form.dgseamulticomp.CurrentCell = form.dgseamulticomp.Rows(1).Cells(0)
-        PressEnter(form.dgseamulticomp, "KeyPress", New KeyPressEventArgs(ChrW(13)))
+        PressEnter(form.dgseamulticomp, "KeyPress", New KeyPressEventArgs(ControlChars.Cr))
         Assert.Contains("mstsc.exe /v:LT05", WaitFor("mstsc.exe"))
         Assert.False(form.Visible)
     End Sub
