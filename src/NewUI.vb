@@ -1,5 +1,4 @@
 Imports System.Collections.ObjectModel
-Imports System.Runtime.InteropServices
 Imports System.Management
 Imports System.IO
 ''' <summary>
@@ -9,13 +8,6 @@ Imports System.IO
 ''' </summary>
 Public Class NewUi
 
-    ''' <summary>
-    ''' GetAsyncKeyState reads the live keyboard, not the event's key. Its result is nonzero when
-    ''' the key is down now, or when it was pressed since the last poll, so the key handlers below
-    ''' test the event's own key instead.
-    ''' </summary>
-    <DllImport("user32")> Private Shared Function GetAsyncKeyState(ByVal vKey As Integer) As Short
-    End Function
     Private Sub NewUI_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim parg As ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
         Dim rdpud As Boolean = False
